@@ -4,6 +4,8 @@ using WindowsLive.Writer.Api;
 
 namespace PasteSourceAsHtml
 {
+    [WriterPlugin("1ac4dfd4-4264-44e8-8b49-a9739f136815", "Paste Source As Html")]
+    [InsertableContentSource("Paste as Html")]
     public class Plugin : ContentSource
     {
         public override DialogResult CreateContent(IWin32Window dialogOwner, ref string newContent)

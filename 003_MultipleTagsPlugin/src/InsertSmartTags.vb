@@ -29,7 +29,7 @@ Public Class InsertSmartTags
                     myTags = fmcoForm.txtTags.Text
                     ' The converted output is stored, not the raw text. GeneratePublishHtml reads
                     ' this key back.
-                    newContent.Properties.SetString("TAGS", ct.ToTags(myTags))
+                    newContent.Properties.SetString("TAGS", ct.CreateTags(myTags))
                 End If
                 Return objRes
             Catch ex As Exception
