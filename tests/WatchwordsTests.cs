@@ -101,7 +101,7 @@ namespace Plugins.Tests
                 Session.Click(error, "OK");
             });
 
-            Assert.Contains(Session.Inserted("No content."), output);
+            Assert.Contains("Result: Cancel" + Environment.NewLine + "No content.", output);
         }
     }
 }

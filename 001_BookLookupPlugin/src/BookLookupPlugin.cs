@@ -61,23 +61,25 @@ namespace BookLookupPlugin
         }
         private ListViewItem GetContent()
         {
-            searchForm form = new searchForm();
-            ListViewItem myItem = null;
-            form.ShowDialog();
-
-            if (form.ResultListViewItem != null)
+            using (searchForm form = new searchForm())
             {
-                myItem = form.ResultListViewItem;
+                ListViewItem myItem = null;
+                form.ShowDialog();
+
+                if (form.ResultListViewItem != null)
+                {
+                    myItem = form.ResultListViewItem;
+                    return myItem;
+                }
+                else if (form.DialogResult != DialogResult.Cancel)
+                {
+                    // No item and no Cancel result counts as a failed lookup. A cancelled dialog
+                    // returns null.
+                    throw new Exception("Unable to retrieve data.  Please try again later.");
+                }
+
                 return myItem;
             }
-            else if (form.DialogResult != DialogResult.Cancel)
-            {
-                // No item and no Cancel result counts as a failed lookup. A cancelled dialog
-                // returns null.
-                throw new Exception("Unable to retrieve data.  Please try again later.");
-            }
-
-            return myItem;
         }
     }
 }

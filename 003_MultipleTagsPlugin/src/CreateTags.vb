@@ -13,7 +13,7 @@ Public Class CreateTags
     ''' </summary>
     Public Function CreateTags(ByVal text As String) As String
         Dim xml As New XmlDocument
-        xml.Load(My.Computer.FileSystem.CurrentDirectory() & "\Plugins\TagTemplates.xml")
+        xml.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins\TagTemplates.xml"))
         Dim html As New StringBuilder("<!--StartInsertedTags: " & text & ":EndInsertedTags-->")
         For Each site As XmlNode In xml.SelectNodes("//site[inUse='true']")
             Dim links As New List(Of String)

@@ -1,10 +1,10 @@
 ''' <summary>
-''' Writes the default Plugins\TagTemplates.xml under the current directory: one site element per
+''' Writes the default Plugins\TagTemplates.xml under the application folder: one site element per
 ''' tag site, each with its tag URL ({tag} marks where the tag goes) and whether it is in use.
 ''' </summary>
 Public Class CreateXmlFile
     Public Sub CreateXMLFile()
-        Dim pluginsDir As String = My.Computer.FileSystem.CurrentDirectory & "\Plugins"
+        Dim pluginsDir As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins")
         Dim templates As XElement = _
             <tagTemplates>
                 <site name="Technorati">

@@ -26,8 +26,8 @@ Public Class FormTags
     Private Sub FormTags_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             'Create XML file
-            Dim xmlFileName As String = My.Computer.FileSystem.CurrentDirectory + "\Plugins\TagTemplates.xml"
-            ' The path is built from the process's current directory, not the plug-in's location.
+            Dim xmlFileName As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins\TagTemplates.xml")
+            ' The path is built from the application folder, whatever the working directory.
             ' An existing template file is never overwritten; it is only created when missing.
             If Not My.Computer.FileSystem.FileExists(xmlFileName) Then
                 Dim xmlFile As New CreateXmlFile

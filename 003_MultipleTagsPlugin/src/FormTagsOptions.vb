@@ -11,9 +11,9 @@ Public Class FormTagsOptions
 
     Private Sub FormTagsOptions_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' The path is built from the current directory, so the file used depends on the host's
-            ' working directory. A default file is created first so LoadXML has something to read.
-            If Not My.Computer.FileSystem.FileExists(My.Computer.FileSystem.CurrentDirectory & "\Plugins\TagTemplates.xml") Then
+            ' The path is built from the application folder, whatever the host's working directory.
+            ' A default file is created first so LoadXML has something to read.
+            If Not My.Computer.FileSystem.FileExists(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins\TagTemplates.xml")) Then
                 Dim ctx As New CreateXmlFile
                 ctx.CreateXMLFile()
             End If
@@ -33,7 +33,7 @@ Public Class FormTagsOptions
     Private Sub LoadXML()
         Try
             xmlText = New XmlDocument
-            xmlText.Load(My.Computer.FileSystem.CurrentDirectory() & "\Plugins\TagTemplates.xml")
+            xmlText.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins\TagTemplates.xml"))
         Catch ex As Exception
             Dim Log As New LogFile
             Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
@@ -54,8 +54,14 @@ Public Class FormTagsOptions
                 cmbTemplates.Items.Add(ni.Current.GetAttribute("name", String.Empty))
             End While
             ' Items.Clear reset the index to -1, so this always raises SelectedIndexChanged and
-            ' loads the first site.
-            cmbTemplates.SelectedIndex = 0
+            ' loads the first site. With no site left, the fields are cleared.
+            If cmbTemplates.Items.Count > 0 Then
+                cmbTemplates.SelectedIndex = 0
+            Else
+                cmbTemplates.Text = String.Empty
+                txtTemplate.Text = String.Empty
+                chkInUse.Checked = False
+            End If
         Catch ex As Exception
             Dim Log As New LogFile
             Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
@@ -70,12 +76,12 @@ Public Class FormTagsOptions
             Dim expression As XPathExpression
             ' Sites are matched by the combo text. If several share a name, the last match wins
             ' because the loop overwrites.
-            expression = navigator.Compile(String.Format("//site[@name='{0}']/tagFormat", cmbTemplates.Text))
+            expression = navigator.Compile(String.Format("//site[@name={0}]/tagFormat", XPathLiteral(cmbTemplates.Text)))
             Dim ni As XPathNodeIterator = navigator.Select(expression)
             While ni.MoveNext
                 txtTemplate.Text = ni.Current.Value.ToString
             End While
-            expression = navigator.Compile(String.Format("//site[@name='{0}']/inUse", cmbTemplates.Text))
+            expression = navigator.Compile(String.Format("//site[@name={0}]/inUse", XPathLiteral(cmbTemplates.Text)))
             ni = navigator.Select(expression)
             While ni.MoveNext
                 ' Only the exact value "true" checks the box. Any other value clears it, and with
@@ -91,6 +97,15 @@ Public Class FormTagsOptions
             Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The name as an XPath string literal, in the quotes that it doesn't hold.
+    ''' </summary>
+    Private Shared Function XPathLiteral(ByVal name As String) As String
+        If Not name.Contains("'") Then Return "'" & name & "'"
+        If Not name.Contains("""") Then Return """" & name & """"
+        Return "concat('" & name.Replace("'", "',""'"",'") & "')"
+    End Function
 
     Private Sub cmbTemplates_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbTemplates.SelectedIndexChanged
         Try
@@ -142,17 +157,17 @@ Public Class FormTagsOptions
             Dim xml As XmlDocument
             xml = New XmlDocument
             If Not cmbTemplates.Text Is Nothing Then
-                xml.Load(My.Computer.FileSystem.CurrentDirectory() & "\Plugins\TagTemplates.xml")
+                xml.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins\TagTemplates.xml"))
                 Dim node As XmlNode = Nothing
                 ' Only the first site with this name is removed.
-                node = xml.SelectSingleNode(String.Format("//site[@name='{0}']", cmbTemplates.Text))
+                node = xml.SelectSingleNode(String.Format("//site[@name={0}]", XPathLiteral(cmbTemplates.Text)))
                 If Not node Is Nothing Then
                     ' RemoveChild needs the site to be a direct child of the root element. A
                     ' deeper match throws, which is logged, and the file is not saved.
                     xml.DocumentElement.RemoveChild(node)
                 End If
                 ' The file is saved even when nothing matched.
-                xml.Save(My.Computer.FileSystem.CurrentDirectory() & "\Plugins\TagTemplates.xml")
+                xml.Save(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins\TagTemplates.xml"))
             End If
             LoadSites()
         Catch ex As Exception
@@ -174,9 +189,9 @@ Public Class FormTagsOptions
             Dim xml As XmlDocument
             xml = New XmlDocument
             If Not cmbTemplates.Text Is Nothing Then
-                xml.Load(My.Computer.FileSystem.CurrentDirectory() & "\Plugins\TagTemplates.xml")
+                xml.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins\TagTemplates.xml"))
                 Dim node As XmlNode = Nothing
-                node = xml.SelectSingleNode(String.Format("//site[@name='{0}']", cmbTemplates.Text))
+                node = xml.SelectSingleNode(String.Format("//site[@name={0}]", XPathLiteral(cmbTemplates.Text)))
                 If Not node Is Nothing Then
                     ' If the site has no tagFormat or inUse child, the indexer gives Nothing and
                     ' this throws. The error is logged and nothing is saved.
@@ -187,7 +202,7 @@ Public Class FormTagsOptions
                         node("inUse").InnerText = "false"
                     End If
                 End If
-                xml.Save(My.Computer.FileSystem.CurrentDirectory() & "\Plugins\TagTemplates.xml")
+                xml.Save(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins\TagTemplates.xml"))
             End If
         Catch ex As Exception
             Dim Log As New LogFile

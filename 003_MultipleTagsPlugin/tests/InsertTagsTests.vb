@@ -6,7 +6,8 @@ Imports Xunit
 
 ''' <summary>
 ''' The Insert Tags jobs, run by the host on the built plug-in, each in a fresh working directory
-''' so that Plugins\TagTemplates.xml starts as the plug-in writes it.
+''' and with no Plugins\TagTemplates.xml in the application folder, so that it starts as the
+''' plug-in writes it.
 ''' </summary>
 Public Class InsertTagsTests
     Implements IDisposable
@@ -16,13 +17,15 @@ Public Class InsertTagsTests
 
     Public Sub New()
         Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-        templates = Path.Combine(Environment.CurrentDirectory, "Plugins", "TagTemplates.xml")
+        templates = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins", "TagTemplates.xml")
+        File.Delete(templates)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Dim workDir As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = previousDirectory
         Directory.Delete(workDir, True)
+        File.Delete(templates)
     End Sub
 
     Private Shared Function TagsDialog(ByVal tags As String) As Action(Of Form)
@@ -39,6 +42,16 @@ Public Class InsertTagsTests
         Assert.Contains(Session.Inserted("<!--StartInsertedTags: mono, winforms:EndInsertedTags-->" &
             "<p><span class=""TagSite"">Technorati:</span> <a href=""http://technorati.com/tag/mono"" rel=""tag"">mono</a>, <a href=""http://technorati.com/tag/winforms"" rel=""tag"">winforms</a></p>" &
             "<p><span class=""TagSite"">del.icio.us:</span> <a href=""http://del.icio.us/tag/mono"" rel=""tag"">mono</a>, <a href=""http://del.icio.us/tag/winforms"" rel=""tag"">winforms</a></p>"), output)
+    End Sub
+
+    <Fact>
+    Public Sub InsertReadsTheTemplatesInTheApplicationFolderNotTheWorkingDirectory()
+        Directory.CreateDirectory(Path.GetDirectoryName(templates))
+        File.WriteAllText(templates, "<tagTemplates><site name=""Mine""><tagFormat>http://mine.example/{tag}</tagFormat><inUse>true</inUse></site></tagTemplates>")
+
+        Dim output As String = Session.Run({"insert", "Insert Tags"}, TagsDialog("mono"))
+
+        Assert.Contains(Session.Inserted("<!--StartInsertedTags: mono:EndInsertedTags--><p><span class=""TagSite"">Mine:</span> <a href=""http://mine.example/mono"" rel=""tag"">mono</a></p>"), output)
     End Sub
 
     <Fact>
@@ -139,7 +152,7 @@ Public Class InsertTagsTests
                                               Session.Click(box, "OK")
                                           End Sub
 
-        Session.Run({"options", "Insert Tags"}, errorBox, errorBox, errorBox, Sub(options) Session.Click(options, "btnCancel"))
+        Session.Run({"options", "Insert Tags"}, errorBox, errorBox, Sub(options) Session.Click(options, "btnCancel"))
 
         Assert.Contains("Data at the root level is invalid", File.ReadAllText(log).Substring(logged))
     End Sub

@@ -56,13 +56,14 @@ namespace Watchwords
                 {
                     WebRequest Request = WebRequest.Create(url);
                     Request.Timeout = 5000;
-                    WebResponse Response = Request.GetResponse();
-                    StreamReader ResponseReader = new StreamReader(
-                        Response.GetResponseStream(), Encoding.GetEncoding("ISO-8859-15"));
+                    using (WebResponse Response = Request.GetResponse())
+                    using (StreamReader ResponseReader = new StreamReader(
+                        Response.GetResponseStream(), Encoding.GetEncoding("ISO-8859-15")))
+                    {
+                        watchwords = ResponseReader.ReadToEnd();
 
-                    watchwords = ResponseReader.ReadToEnd();
-
-                    ResponseReader.Close();
+                        ResponseReader.Close();
+                    }
 
                     Properties.CacheString = watchwords;
                     Properties.CacheDate = DateTime.Today;
@@ -72,6 +73,7 @@ namespace Watchwords
                 {
                     PluginDiagnostics.DisplayError("Error requesting Watchwords server",
                     "Todays Watchwords couldn't be fetched from "+ url + " within 5 seconds.");
+                    return DialogResult.Cancel;
                 }
             }
 

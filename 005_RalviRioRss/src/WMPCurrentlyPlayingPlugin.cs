@@ -39,6 +39,7 @@ namespace RalviRio.Rss
 				string		 Album = WMPMetaData.GetValue("Album", "No Album") as string;
 				string		 Author = WMPMetaData.GetValue("Author", "No Author") as string;
 				string		 Duration = WMPMetaData.GetValue("durationString", "No Duration") as string;
+				WMPMetaData.Close();
 				StringBuilder	 NewContent = new StringBuilder();
 
 				// Every value is HTML-encoded before formatting, so characters like < or & in a

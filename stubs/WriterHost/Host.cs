@@ -1,5 +1,5 @@
-// Stand-in for the blog editor itself: a short host that loads the plug-ins from Plugins/ under
-// the working directory and runs their jobs, one command after another in one process:
+// Stand-in for the blog editor itself: a short host that loads the plug-ins from Plugins/ beside
+// it, whatever the working directory, and runs their jobs, one command after another in one process:
 //   list | insert NAME | options NAME | edit | resize W H
 using System;
 using System.Collections.Generic;
@@ -46,7 +46,7 @@ namespace WriterHost
         {
             try
             {
-                new Host(Path.Combine(Environment.CurrentDirectory, "Plugins"), Console.Out).Run(args);
+                new Host(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins"), Console.Out).Run(args);
                 return 0;
             }
             catch (Exception ex)
