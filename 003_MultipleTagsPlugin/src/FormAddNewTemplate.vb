@@ -19,7 +19,7 @@ Public Class FormAddNewTemplate
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 End Class

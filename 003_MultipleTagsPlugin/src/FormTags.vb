@@ -43,7 +43,7 @@ Public Class FormTags
             If ex.InnerException IsNot Nothing Then
                 innerText = ex.InnerException.ToString
             End If
-            logfile.WriteToLog(ex.Message.ToString + " " + innerText)
+            logfile.WriteToLog(ex.Message + " " + innerText)
         End Try
     End Sub
     Public Function GetProgramVersion() As String

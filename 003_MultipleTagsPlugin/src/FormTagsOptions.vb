@@ -14,15 +14,15 @@ Public Class FormTagsOptions
             ' The path is built from the application folder, whatever the host's working directory.
             ' A default file is created first so LoadXML has something to read.
             If Not My.Computer.FileSystem.FileExists(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins\TagTemplates.xml")) Then
-                Dim ctx As New CreateXmlFile
-                ctx.CreateXMLFile()
+                Dim xmlFile As New CreateXmlFile
+                xmlFile.CreateXMLFile()
             End If
             LoadXML()
             LoadSites()
             txtHTMLTemplate.Text = My.Settings.HtmlTemplate.ToString
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 
@@ -36,7 +36,7 @@ Public Class FormTagsOptions
             xmlText.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins\TagTemplates.xml"))
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 
@@ -64,7 +64,7 @@ Public Class FormTagsOptions
             End If
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 
@@ -79,14 +79,14 @@ Public Class FormTagsOptions
             expression = navigator.Compile(String.Format("//site[@name={0}]/tagFormat", XPathLiteral(cmbTemplates.Text)))
             Dim ni As XPathNodeIterator = navigator.Select(expression)
             While ni.MoveNext
-                txtTemplate.Text = ni.Current.Value.ToString
+                txtTemplate.Text = ni.Current.Value
             End While
             expression = navigator.Compile(String.Format("//site[@name={0}]/inUse", XPathLiteral(cmbTemplates.Text)))
             ni = navigator.Select(expression)
             While ni.MoveNext
                 ' Only the exact value "true" checks the box. Any other value clears it, and with
                 ' no inUse element the box keeps its previous state.
-                If ni.Current.Value.ToString = "true" Then
+                If ni.Current.Value = "true" Then
                     chkInUse.Checked = True
                 Else
                     chkInUse.Checked = False
@@ -94,7 +94,7 @@ Public Class FormTagsOptions
             End While
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 
@@ -112,7 +112,7 @@ Public Class FormTagsOptions
             LoadTemplate()
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 
@@ -121,7 +121,7 @@ Public Class FormTagsOptions
             AddNewTemplate()
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 
@@ -136,18 +136,18 @@ Public Class FormTagsOptions
             End If
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
             ' Only the HTML template is stored here. Template edits are written only by Save This.
-            My.Settings.HtmlTemplate = txtHTMLTemplate.Text.Trim.ToString
+            My.Settings.HtmlTemplate = txtHTMLTemplate.Text.Trim
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 
@@ -172,7 +172,7 @@ Public Class FormTagsOptions
             LoadSites()
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 
@@ -198,7 +198,7 @@ Public Class FormTagsOptions
                     node("tagFormat").InnerText = txtTemplate.Text
                     If chkInUse.Checked Then
                         node("inUse").InnerText = "true"
-                    ElseIf Not chkInUse.Checked Then
+                    Else
                         node("inUse").InnerText = "false"
                     End If
                 End If
@@ -206,7 +206,7 @@ Public Class FormTagsOptions
             End If
         Catch ex As Exception
             Dim Log As New LogFile
-            Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+            Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
         End Try
     End Sub
 End Class

@@ -19,14 +19,14 @@ Public Class InsertSmartTags
 
     'Called when user clicks to insert a new smart content
     Public Overrides Function CreateContent(ByVal dialogOwner As System.Windows.Forms.IWin32Window, ByVal newContent As ISmartContent) As System.Windows.Forms.DialogResult
-        Using fmcoForm As New FormTags
+        Using tagsForm As New FormTags
             Dim objRes As System.Windows.Forms.DialogResult
-            objRes = fmcoForm.ShowDialog
+            objRes = tagsForm.ShowDialog
             Dim ct As New CreateTags
             Try
                 ' Only OK stores tags. Any other result is returned without touching newContent.
                 If objRes = Windows.Forms.DialogResult.OK Then
-                    myTags = fmcoForm.txtTags.Text
+                    myTags = tagsForm.txtTags.Text
                     ' The converted output is stored, not the raw text. GeneratePublishHtml reads
                     ' this key back.
                     newContent.Properties.SetString("TAGS", ct.CreateTags(myTags))
@@ -34,15 +34,15 @@ Public Class InsertSmartTags
                 Return objRes
             Catch ex As Exception
                 Dim Log As New LogFile
-                Log.WriteToLog(ex.Message.ToString & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
+                Log.WriteToLog(ex.Message & " " & If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString))
             End Try
         End Using
     End Function
 
     Public Overrides Sub EditOptions(ByVal dialogOwner As System.Windows.Forms.IWin32Window)
-        Using ocForm As New FormTagsOptions
+        Using optionsForm As New FormTagsOptions
             Try
-                ocForm.ShowDialog()
+                optionsForm.ShowDialog()
             Catch ex As Exception
 
             End Try
@@ -50,16 +50,14 @@ Public Class InsertSmartTags
     End Sub
 
     Public Overrides Function CreateEditor(ByVal editorSite As ISmartContentEditorSite) As SmartContentEditor
-        Dim te As New TagsEditor(editorSite)
-        Return te
+        Return New TagsEditor(editorSite)
     End Function
 
     'Generate the html that is shown in the editor window and is published
     Public Overrides Function GeneratePublishHtml(ByVal content As ISmartContent, ByVal publishingContext As IPublishingContext) As String
         Try
             ' Content with no "TAGS" key publishes as an empty string.
-            Dim strTags As String = content.Properties.GetString("TAGS", String.Empty)
-            Return strTags.ToString
+            Return content.Properties.GetString("TAGS", String.Empty)
         Catch ex As Exception
             ' Failures reach the host as a new Exception with the same message and inner
             ' exception.
