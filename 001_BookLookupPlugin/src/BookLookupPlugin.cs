@@ -28,7 +28,7 @@ namespace BookLookupPlugin
             }
             catch (Exception ex)
             {
-                MessageBox.Show(ex.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning);
                 return DialogResult.OK;
             }
         }
@@ -63,13 +63,11 @@ namespace BookLookupPlugin
         {
             using (searchForm form = new searchForm())
             {
-                ListViewItem myItem = null;
                 form.ShowDialog();
 
                 if (form.ResultListViewItem != null)
                 {
-                    myItem = form.ResultListViewItem;
-                    return myItem;
+                    return form.ResultListViewItem;
                 }
                 else if (form.DialogResult != DialogResult.Cancel)
                 {
@@ -78,7 +76,7 @@ namespace BookLookupPlugin
                     throw new Exception("Unable to retrieve data.  Please try again later.");
                 }
 
-                return myItem;
+                return null;
             }
         }
     }
