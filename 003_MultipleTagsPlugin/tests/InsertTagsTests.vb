@@ -5,7 +5,7 @@ Imports Plugins.Tests
 Imports Xunit
 
 ''' <summary>
-''' The Insert Tags jobs, run by the host on the built plug-in, each in a fresh working directory
+''' Insert Tags, run by the host on the built plug-in, each test in a fresh working directory
 ''' and with no Plugins\TagTemplates.xml in the application folder, so that it starts as the
 ''' plug-in writes it.
 ''' </summary>

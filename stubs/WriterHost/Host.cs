@@ -1,5 +1,5 @@
 // Stand-in for the blog editor itself: a short host that loads the plug-ins from Plugins/ beside
-// it, whatever the working directory, and runs their jobs, one command after another in one process:
+// it, whatever the working directory, and runs them, one command after another in one process:
 //   list | insert NAME | options NAME | edit | resize W H
 using System;
 using System.Collections.Generic;
